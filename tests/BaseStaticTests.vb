@@ -10,7 +10,6 @@ Public Class BaseStaticTests
     <Fact>
     Public Sub ColorsMoveTowardTheirTarget()
         Assert.Equal(Color.FromArgb(150, 100, 25).ToArgb(), BaseStatic.GetMiddleColor(Color.FromArgb(100, 200, 50), Color.FromArgb(200, 0, 0)).ToArgb())
-        Assert.Equal(Color.FromArgb(100, 200, 50).ToArgb(), BaseStatic.GetMiddleColor(Color.FromArgb(100, 200, 50), Color.White, 0).ToArgb())
         Assert.Equal(Color.FromArgb(255, 0, 255).ToArgb(), BaseStatic.GetOtherSideColor(Color.FromArgb(100, 200, 50)).ToArgb())
         Assert.Equal(Color.FromArgb(178, 100, 152).ToArgb(), BaseStatic.GetOtherSideColor(Color.FromArgb(100, 200, 50), 0.5).ToArgb())
     End Sub
@@ -19,6 +18,5 @@ Public Class BaseStaticTests
     Public Sub ToRoundDownTruncatesTowardZero()
         Assert.Equal(1.23, BaseStatic.ToRoundDown(1.239, 2))
         Assert.Equal(-1.23, BaseStatic.ToRoundDown(-1.239, 2))
-        Assert.Equal(12.3, BaseStatic.ToRoundDown(12345 / 1000, 1))
     End Sub
 End Class

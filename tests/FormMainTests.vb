@@ -17,13 +17,13 @@ Public Class FormMainTests
         For Each f As Form In Forms
             f.Dispose()
         Next
-        Application.DoEvents()
         File.Delete(SaveFile)
     End Sub
 
     Private Function ShowMain() As FormMain
         Dim main As New FormMain
         Forms.Add(main)
+        Assert.Equal(SaveFile, main.SaveFilePath)
         main.Show()
         Return main
     End Function
