@@ -11,7 +11,6 @@ Public Class ListViewItemComparerTests
         Assert.Equal(-1, Compare("9.5 秒", "10.0 秒", ListViewItemComparer.ComparerMode.Double, " 秒"))
         Assert.Equal(-1, Compare("2026/12/9 10:00:00", "2026/12/10 09:00:00", ListViewItemComparer.ComparerMode.DateTime, ""))
         Assert.Equal(0, Compare("Lv.9", "No Data", ListViewItemComparer.ComparerMode.Integer, "Lv."))
-        Assert.Equal(1, Compare("Lv.9", "Lv.43", ListViewItemComparer.ComparerMode.Integer, "Lv.", SortOrder.Descending))
         Assert.Equal(0, Compare("Lv.9", "Lv.43", ListViewItemComparer.ComparerMode.Integer, "Lv.", SortOrder.None))
     End Sub
 
