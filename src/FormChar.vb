@@ -88,7 +88,7 @@ Public Class FormChar
 									Me.TextBoxSearch,
 									Me.ButtonSearch,
 									Me.SplitContainerCharacters,
-									Me.SplitContainerCharacters.Panel2,
+									Me.SplitContainerCharacters.Panel1,
 									Me.ListViewCharacters
 											   }
 
@@ -145,6 +145,7 @@ Public Class FormChar
 				BaseStatic.SetFontSize(ctlG, ctlB.Size, DesignConst.PrimaryFontName, wrkColumn(LayoutList.Character), wrkSize, getFontSize)
 				wrkFont = New Font(DesignConst.PrimaryFontName, wrkSize)
 				ctlG.DrawString(wrkColumn(LayoutList.Character), wrkFont, ctlBr, New Point(0, 0))
+				BaseStatic.Disposer(wrkFont)
 				' Complexity is the count of non-white pixels in the 50×50 bitmap, so it ranges
 				' 0..2500; a character inking 300 pixels scores 300.
 				For h As Integer = 0 To ctlB.Height - 1

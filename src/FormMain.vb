@@ -115,9 +115,12 @@ Public Class FormMain
                 MakeSetting()
 
                 Dim MyChar As String = CharList.GetChar(Setting.Complexity)
-                ' With no character for this complexity, the method returns before a GamePanel is
-                ' created.
-                If MyChar.Length = 0 Then Return
+                ' With no character for this complexity, no GamePanel is created and the form goes
+                ' back to setting mode.
+                If MyChar.Length = 0 Then
+                    Mode = ModeList.Setting
+                    Return
+                End If
 
                 game = New GamePanel(Setting, MyChar)
                 game.Dock = DockStyle.Fill
@@ -1072,7 +1075,7 @@ Public Class FormMain
                 Disposer(dialog)
 
             Case "reset"
-                Me.BackColor = Color.FromArgb(64, 64, 64)
+                Me.BackColor = Color.FromArgb(50, 50, 50)
 
             Case "switchime", "ime"
                 AutoIME = Not AutoIME
@@ -1228,9 +1231,10 @@ Public Class FormMain
 
                     If item IsNot Nothing Then
                         ListViewHistory.Items.Add(item)
-                        ' The key moves on only when a row is actually added. Comment lines and
-                        ' unknown versions leave it unchanged, and AddHistory uses this same value
-                        ' as the key for the next appended line.
+                        ' The key moves on when a row is added, or in SplitHistory10 when it drops
+                        ' a line for a cell it cannot read. Comment lines and unknown versions leave
+                        ' it unchanged, and AddHistory uses this same value as the key for the next
+                        ' appended line.
                         LastLoadHistory = item.Text
                     End If
                 End While
@@ -1327,7 +1331,10 @@ Public Class FormMain
             End If
             item.SubItems.Add(CStr(line(HistoryList10.Version)))
         Catch ex As Exception
-            'nop
+            ' A line with a cell that cannot be read gives no row, but its date stays the key of
+            ' the next line, as it was when that line was written.
+            LastLoadHistory = item.Text
+            item = Nothing
         End Try
     End Sub
 

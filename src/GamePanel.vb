@@ -450,8 +450,10 @@ Public Class GamePanel
 
         ' The background must be BackColor, because the trimming scans compare against it.
         gWork.Clear(BackColor)
-        gWork.DrawString(CorrectAnswer, New Font("ＭＳ Ｐゴシック", FontSize), BrushMain, WorkingPoint)
+        Dim FontWork As New Font("ＭＳ Ｐゴシック", FontSize)
+        gWork.DrawString(CorrectAnswer, FontWork, BrushMain, WorkingPoint)
 
+        Disposer(FontWork)
         Disposer(gWork)
 
         ' -1 marks an edge not found yet. An image with no differing pixel keeps all four at -1.
@@ -470,8 +472,8 @@ Public Class GamePanel
                 For PointX As Integer = 0 To ImageSize.Width - 1
                     If Not JudgeColor(BitmapWork.GetPixel(PointX, PointY), BackColor) Then
                         ' Bottom and Right are distances from the far edge; e.g. row 900 of 1040
-                        ' gives Bottom 140.
-                        .Bottom = ImageSize.Height - PointY
+                        ' gives Bottom 139.
+                        .Bottom = ImageSize.Height - 1 - PointY
                         Exit For
                     End If
                 Next
@@ -489,7 +491,7 @@ Public Class GamePanel
             For PointX As Integer = ImageSize.Width - 1 To 0 Step -1
                 For PointY As Integer = 0 To ImageSize.Height - 1
                     If Not JudgeColor(BitmapWork.GetPixel(PointX, PointY), BackColor) Then
-                        .Right = ImageSize.Width - PointX
+                        .Right = ImageSize.Width - 1 - PointX
                         Exit For
                     End If
                 Next

@@ -192,8 +192,9 @@ Public Class FormMainTests
         Assert.Equal("Lv.44 (Middle) &Start", main.ButtonStart.Text)
         Answer(main, "level")
         Assert.Equal("Middle &Start", main.ButtonStart.Text)
+        main.BackColor = Color.White
         Answer(main, "reset")
-        Assert.Equal(Color.FromArgb(64, 64, 64).ToArgb(), main.BackColor.ToArgb())
+        Assert.Equal(Color.FromArgb(50, 50, 50).ToArgb(), main.BackColor.ToArgb())
         Answer(main, "start")
         Assert.NotNull(Game(main))
         Answer(main, "finish")
