@@ -175,7 +175,7 @@ Public Class FormChar
 
 		For i As Integer = 0 To Me.CharacterList.Length - 1
 			' List.Sort is unstable, so characters with equal Complexity have no fixed order.
-			Me.CharacterList(i).Sort(AddressOf CompareByID)
+			Me.CharacterList(i).Sort(AddressOf CompareByComplexity)
 		Next
 	End Sub
 
@@ -255,7 +255,7 @@ Public Class FormChar
 	''' Orders by Complexity ascending; values lie within 0..2500, so the subtraction cannot
 	''' overflow.
 	''' </summary>
-	Private Function CompareByID(a As Tuple(Of String, CharacterData), b As Tuple(Of String, CharacterData)) As Integer
+	Private Function CompareByComplexity(a As Tuple(Of String, CharacterData), b As Tuple(Of String, CharacterData)) As Integer
 		Return a.Item2.Complexity - b.Item2.Complexity
 	End Function
 

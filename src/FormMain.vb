@@ -21,7 +21,7 @@ Public Class FormMain
 
     ''' <summary>
     ''' Column indexes of ListViewHistory. The columns built in MakeHistoryListView and the subitems
-    ''' added in SplitHistory10 follow this order, and MekeInformation and CopyHistory read cells by
+    ''' added in SplitHistory10 follow this order, and MakeInformation and CopyHistory read cells by
     ''' it.
     ''' </summary>
     Private Enum HistoryList
@@ -152,12 +152,12 @@ Public Class FormMain
             ' This setter also runs from InitializeComponent and the constructor, before any round
             ' exists, so game may be Nothing here.
             MyBase.BackColor = value
-            Dim back2 As Color = GetOtherSideColor(value, 1)
-            Dim back3 As Color = GetOtherSideMonoColor(value, 1)
+            Dim otherSideColor As Color = GetOtherSideColor(value, 1)
+            Dim otherSideMonoColor As Color = GetOtherSideMonoColor(value, 1)
 
             If game IsNot Nothing Then
                 game.MainColor = value
-                game.BackColor = back3
+                game.BackColor = otherSideMonoColor
             End If
 
             SplitContainerTitle.BackColor = value
@@ -171,18 +171,18 @@ Public Class FormMain
 
             SplitContainerLR.BackColor = value
             SplitContainerLR.Panel1.BackColor = value
-            SplitContainerLR.Panel2.BackColor = back3
+            SplitContainerLR.Panel2.BackColor = otherSideMonoColor
 
             ButtonSound.BackColor = value
-            ButtonSound.ForeColor = back2
+            ButtonSound.ForeColor = otherSideColor
 
             TableLayoutPanelTop.BackColor = value
             ButtonDefault.BackColor = value
             ButtonRandom.BackColor = value
             ButtonAdvance.BackColor = value
-            ButtonDefault.ForeColor = back2
-            ButtonRandom.ForeColor = back2
-            ButtonAdvance.ForeColor = back2
+            ButtonDefault.ForeColor = otherSideColor
+            ButtonRandom.ForeColor = otherSideColor
+            ButtonAdvance.ForeColor = otherSideColor
 
             ' Only direct children of Panel1 are recoloured; labels get a fainter contrast (0.4)
             ' than the buttons (1).
@@ -200,14 +200,14 @@ Public Class FormMain
                 End If
             Next
             ButtonStart.BackColor = value
-            ButtonStart.ForeColor = back2
+            ButtonStart.ForeColor = otherSideColor
 
-            TableLayoutPanelAnswer.BackColor = back3
-            TextBoxAnswer.BackColor = back3
+            TableLayoutPanelAnswer.BackColor = otherSideMonoColor
+            TextBoxAnswer.BackColor = otherSideMonoColor
             ' The answer text contrasts with its own box colour rather than with the form colour.
-            TextBoxAnswer.ForeColor = GetOtherSideMonoColor(back3, 1)
+            TextBoxAnswer.ForeColor = GetOtherSideMonoColor(otherSideMonoColor, 1)
             ButtonAnswer.BackColor = value
-            ButtonAnswer.ForeColor = back2
+            ButtonAnswer.ForeColor = otherSideColor
         End Set
     End Property
 
@@ -414,12 +414,12 @@ Public Class FormMain
             End Select
 
         ElseIf cmd.Length = 5 Then
-            Dim Temp As Integer
-            For Each Line As String In cmd
-                If Integer.TryParse(Line, Temp) = False Then Return False
+            Dim percent As Integer
+            For Each argument As String In cmd
+                If Integer.TryParse(argument, percent) = False Then Return False
                 ' Every value is checked before any bar is changed, so a bad argument leaves all
                 ' bars as they were.
-                If Temp < 0 OrElse 100 < Temp Then Return False
+                If percent < 0 OrElse 100 < percent Then Return False
             Next
             ' Each number is a percentage of the bar's range. For example, 50 gives 1 + 6 * 0.5 =
             ' 4 on TrackBarChar and 1 + 8 * 0.5 = 5 on TrackBarSize. The chance bar runs the other
@@ -560,12 +560,12 @@ Public Class FormMain
         list.Add(New Tuple(Of String, HorizontalAlignment)("学年", HorizontalAlignment.Center))
         list.Add(New Tuple(Of String, HorizontalAlignment)("画数", HorizontalAlignment.Right))
         list.Add(New Tuple(Of String, HorizontalAlignment)("バージョン", HorizontalAlignment.Center))
-        Dim Coll As ColumnHeader
+        Dim header As ColumnHeader
         For Each item As Tuple(Of String, HorizontalAlignment) In list
-            Coll = New ColumnHeader
-            Coll.Text = item.Item1
-            Coll.TextAlign = item.Item2
-            ListViewHistory.Columns.Add(Coll)
+            header = New ColumnHeader
+            header.Text = item.Item1
+            header.TextAlign = item.Item2
+            ListViewHistory.Columns.Add(header)
         Next
 
         ListViewItemSorter = New ListViewItemComparer
@@ -1197,7 +1197,7 @@ Public Class FormMain
         ListViewHistory.Items.Clear()
 
         If IO.File.Exists(SaveFilePath) = False Then
-            MekeInformation()
+            MakeInformation()
             Return
         End If
 
@@ -1251,7 +1251,7 @@ Public Class FormMain
         End Try
 
         ListViewHistory.ResumeLayout()
-        MekeInformation()
+        MakeInformation()
         If count = 0 Then
             ' The last column, Version, keeps its current width.
             For ii As Integer = 0 To ListViewHistory.Columns.Count - 2
@@ -1261,17 +1261,17 @@ Public Class FormMain
         End If
     End Sub
 
-    Private Sub MekeInformation()
+    Private Sub MakeInformation()
         Dim text As String = ""
 
         Dim sum As Integer = 0
-        Dim GetComp As New List(Of String)
+        Dim solvedCharacters As New List(Of String)
         For Each Item As ListViewItem In ListViewHistory.Items
             Dim key As String = Item.SubItems(HistoryList.Character).Text
             ' Each character counts once and only if CharList knows it, so Complete reaches 100%
             ' only when every listed character has been solved.
-            If Not GetComp.Contains(key) AndAlso CharList.CharacterDictionary.ContainsKey(key) Then
-                GetComp.Add(key)
+            If Not solvedCharacters.Contains(key) AndAlso CharList.CharacterDictionary.ContainsKey(key) Then
+                solvedCharacters.Add(key)
             End If
             ' Level cells look like "Lv.5"; the prefix is stripped before summing.
             sum += CInt(Item.SubItems(HistoryList.Level).Text.Replace("Lv.", ""))
@@ -1287,7 +1287,7 @@ Public Class FormMain
             ' Example: levels 3, 4, 5 and 5 give 17 / 4 = 4.25, shown as Lv.4.
             text += "  Average: Lv." & CInt(sum / ListViewHistory.Items.Count)
             ' Example: 30 distinct solved characters out of 1000 listed gives 3, shown as "3.0%".
-            text += "  Complete: " & ToRoundDown(GetComp.Count / CharList.CharacterDictionary.Count * 100, 2).ToString("0.0#") & "%"
+            text += "  Complete: " & ToRoundDown(solvedCharacters.Count / CharList.CharacterDictionary.Count * 100, 2).ToString("0.0#") & "%"
         End If
         LabelInformation.Text = text
     End Sub

@@ -122,7 +122,7 @@ Public Class GamePanel
     Private ImageMask As Bitmap
     Private ImageWork As Bitmap
 
-    Sub New(s As LevelSetting, ca As String)
+    Sub New(levelSetting As LevelSetting, answer As String)
         ' ClientSizeChanged rebuilds and refreshes on its own, so no automatic redraw is needed on
         ' resize.
         ResizeRedraw = False
@@ -130,8 +130,8 @@ Public Class GamePanel
         ' finished frame.
         DoubleBuffered = True
 
-        setting = s
-        _correctAnswer = ca
+        setting = levelSetting
+        _correctAnswer = answer
 
         GazeTimer = New Timer
 
@@ -339,8 +339,8 @@ Public Class GamePanel
     ''' </summary>
     Private Sub MakeNoise()
         NoiseEdgeCount = 5
-        Dim RandomList As New List(Of Cell)
-        Dim RandomList2 As New List(Of Cell)
+        Dim FrontCandidates As New List(Of Cell)
+        Dim BackCandidates As New List(Of Cell)
         Dim RandomIndex As Integer
         Dim NoiseQuantity As Integer
 
@@ -357,14 +357,14 @@ Public Class GamePanel
         ' 1)^2.
         For NoisesIndexY As Integer = 2 To UBound(NoisesFront, 2) - 2 Step 2
             For NoisesIndexX As Integer = 2 To UBound(NoisesFront, 1) - 2 Step 2
-                RandomList.Add(New Cell(NoisesIndexX, NoisesIndexY, True))
+                FrontCandidates.Add(New Cell(NoisesIndexX, NoisesIndexY, True))
             Next
         Next
         ' Back candidates are the odd cells 1 to 9: 5 x 5 = 25. Front and back never share a cell,
         ' and rows and columns 0 and 10 stay empty.
         For NoisesIndexY As Integer = 1 To UBound(NoisesBack, 2) Step 2
             For NoisesIndexX As Integer = 1 To UBound(NoisesBack, 1) Step 2
-                RandomList2.Add(New Cell(NoisesIndexX, NoisesIndexY, True))
+                BackCandidates.Add(New Cell(NoisesIndexX, NoisesIndexY, True))
             Next
         Next
 
@@ -372,18 +372,18 @@ Public Class GamePanel
         ' drawing. Example: a setting of 0.5 gives 8 blocks.
         NoiseQuantity = (NoiseEdgeCount - 1) * (NoiseEdgeCount - 1) * setting.NoiseQuantityFront
         For NoiseIndex As Integer = 1 To NoiseQuantity
-            RandomIndex = GetRandom(0, RandomList.Count - 1)
-            NoisesFront(RandomList(RandomIndex).X, RandomList(RandomIndex).Y).Enabled = True
+            RandomIndex = GetRandom(0, FrontCandidates.Count - 1)
+            NoisesFront(FrontCandidates(RandomIndex).X, FrontCandidates(RandomIndex).Y).Enabled = True
             ' Removing the drawn cell keeps any cell from being picked twice.
-            RandomList.RemoveAt(RandomIndex)
+            FrontCandidates.RemoveAt(RandomIndex)
         Next
 
         ' The product must not exceed the 25 back candidates.
         NoiseQuantity = NoiseEdgeCount * NoiseEdgeCount * setting.NoiseQuantityBack
         For NoiseIndex As Integer = 1 To NoiseQuantity
-            RandomIndex = GetRandom(0, RandomList2.Count - 1)
-            NoisesBack(RandomList2(RandomIndex).X, RandomList2(RandomIndex).Y).Enabled = True
-            RandomList2.RemoveAt(RandomIndex)
+            RandomIndex = GetRandom(0, BackCandidates.Count - 1)
+            NoisesBack(BackCandidates(RandomIndex).X, BackCandidates(RandomIndex).Y).Enabled = True
+            BackCandidates.RemoveAt(RandomIndex)
         Next
     End Sub
     ''' <summary>

@@ -56,7 +56,7 @@ Public Class ListViewItemComparer
     ''' </summary>
     Public WriteOnly Property Units As String()
         Set(value As String())
-            _unints = value
+            _units = value
         End Set
     End Property
 
@@ -73,7 +73,7 @@ Public Class ListViewItemComparer
     Private _order As SortOrder = SortOrder.Ascending
     Private _mode As ComparerMode = ComparerMode.String
     Private _columnModes As ComparerMode()
-    Private _unints As String()
+    Private _units As String()
 
     Public Function Compare(x As Object, y As Object) As Integer Implements IComparer.Compare
         ' With None every pair compares as equal.
@@ -87,12 +87,12 @@ Public Class ListViewItemComparer
 
         ' Units must be set with an entry for Column before sorting. A Nothing array or entry
         ' fails here.
-        If _unints(_column).Length = 0 Then
+        If _units(_column).Length = 0 Then
             StrX = ListViewItemX.SubItems(_column).Text
             StrY = ListViewItemY.SubItems(_column).Text
         Else
-            StrX = ListViewItemX.SubItems(_column).Text.Replace(_unints(_column), "")
-            StrY = ListViewItemY.SubItems(_column).Text.Replace(_unints(_column), "")
+            StrX = ListViewItemX.SubItems(_column).Text.Replace(_units(_column), "")
+            StrY = ListViewItemY.SubItems(_column).Text.Replace(_units(_column), "")
         End If
         ' A per-column mode overwrites _mode, so Mode afterwards reads the mode used last.
         If _columnModes IsNot Nothing AndAlso _columnModes.Length > _column Then
