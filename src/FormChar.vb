@@ -104,7 +104,7 @@ Public Class FormChar
 				Me.CharacterList(i).Clear()
 			Next
 		Else
-			Me.CharacterList = New List(Of Tuple(Of String, CharacterData))(6) {}
+			Me.CharacterList = New List(Of Tuple(Of String, CharacterData))(DesignConst.COMPLEXITY_MAX - 1) {}
 			For i As Integer = 0 To Me.CharacterList.Length - 1
 				Me.CharacterList(i) = New List(Of Tuple(Of String, CharacterData))
 			Next
@@ -264,7 +264,7 @@ Public Class FormChar
 		If level <= 0 Then
 			Return ""
 		End If
-		If level > 7 Then
+		If level > DesignConst.COMPLEXITY_MAX Then
 			Return ""
 		End If
 

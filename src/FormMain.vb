@@ -311,30 +311,30 @@ Public Class FormMain
         ' Also sets the sound button caption.
         SoundMode = SoundModeList.All
 
-        Me.Padding = New Padding(8, 8, 8, 8)
-        SplitContainerLR.SplitterWidth = 8
-        SplitContainerTitle.SplitterWidth = 8
+        Me.Padding = New Padding(DesignConst.EDGE_WIDTH, DesignConst.EDGE_WIDTH, DesignConst.EDGE_WIDTH, DesignConst.EDGE_WIDTH)
+        SplitContainerLR.SplitterWidth = DesignConst.EDGE_WIDTH
+        SplitContainerTitle.SplitterWidth = DesignConst.EDGE_WIDTH
 
         BackColor = Color.FromArgb(50, 50, 50)
 
         ' These ranges replace the designer's values. MakeSetting, the command line percentages,
         ' Default and Advance all assume them.
         TrackBarChar.Minimum = 1
-        TrackBarChar.Maximum = 7
+        TrackBarChar.Maximum = DesignConst.COMPLEXITY_MAX
         ' Ticks every half range: (7 - 1) / 2 = 3, (9 - 1) / 2 = 4, (4 - 0) / 2 = 2, (3 - 1) / 2 =
         ' 1.
         TrackBarChar.TickFrequency = (TrackBarChar.Maximum - TrackBarChar.Minimum) / 2
         TrackBarSize.Minimum = 1
-        TrackBarSize.Maximum = 9
+        TrackBarSize.Maximum = DesignConst.SIZE_MAX
         TrackBarSize.TickFrequency = (TrackBarSize.Maximum - TrackBarSize.Minimum) / 2
         TrackBarNoiseF.Minimum = 0
-        TrackBarNoiseF.Maximum = 4
+        TrackBarNoiseF.Maximum = DesignConst.NOISE_MAX
         TrackBarNoiseF.TickFrequency = (TrackBarNoiseF.Maximum - TrackBarNoiseF.Minimum) / 2
         TrackBarNoiseB.Minimum = 0
-        TrackBarNoiseB.Maximum = 4
+        TrackBarNoiseB.Maximum = DesignConst.NOISE_MAX
         TrackBarNoiseB.TickFrequency = (TrackBarNoiseB.Maximum - TrackBarNoiseB.Minimum) / 2
         TrackBarChance.Minimum = 1
-        TrackBarChance.Maximum = 3
+        TrackBarChance.Maximum = DesignConst.CHANCE_MAX
         TrackBarChance.TickFrequency = (TrackBarChance.Maximum - TrackBarChance.Minimum) / 2
 
         SplitContainerLR.FixedPanel = FixedPanel.Panel1
@@ -833,12 +833,12 @@ Public Class FormMain
         ' Setting mode first, so the ValueChanged handler applies the values below to Setting.
         Mode = ModeList.Setting
 
-        TrackBarChar.Value = 6
-        TrackBarSize.Value = 5
-        TrackBarNoiseF.Value = 0
-        TrackBarNoiseB.Value = 3
+        TrackBarChar.Value = DesignConst.DEFAULT_COMPLEXITY
+        TrackBarSize.Value = DesignConst.DEFAULT_FOCUSSIZE
+        TrackBarNoiseF.Value = DesignConst.DEFAULT_NOISEQUANTITYFRONT
+        TrackBarNoiseB.Value = DesignConst.DEFAULT_NOISEQUANTITYBACK
         ' Bar position 2 of 3, which MakeSetting turns into 2 tries.
-        TrackBarChance.Value = TrackBarChance.Maximum - 2 + 1
+        TrackBarChance.Value = TrackBarChance.Maximum - DesignConst.DEFAULT_CHANCE + 1
         ChangeTrackBarText()
         PlaySound(SoundTypeList.FeedBack, "push")
     End Sub
@@ -1353,17 +1353,17 @@ Public Class FormMain
         Dim line As String = ""
         Try
             ' The version is written as Major.Minor; LoadHistory reads back only "1.0".
-            line &= My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & ","
+            line &= My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & SEP_CHAR
             ' This date is read back as the row's Text, so it becomes the key for the line
             ' appended after it.
-            line &= Date.Now.ToString("yyyy/MM/dd HH:mm:ss") & ","
-            line &= game.CorrectAnswer & ","
-            line &= Setting.Level & ","
-            line &= Setting.Difficulty & ","
-            line &= Setting.Chance.ToString & ","
-            line &= game.Time.ToString & ","
-            line &= TryCount.ToString & ","
-            line &= FailureCharacters & ","
+            line &= Date.Now.ToString("yyyy/MM/dd HH:mm:ss") & SEP_CHAR
+            line &= game.CorrectAnswer & SEP_CHAR
+            line &= Setting.Level & SEP_CHAR
+            line &= Setting.Difficulty & SEP_CHAR
+            line &= Setting.Chance.ToString & SEP_CHAR
+            line &= game.Time.ToString & SEP_CHAR
+            line &= TryCount.ToString & SEP_CHAR
+            line &= FailureCharacters & SEP_CHAR
             ' Gaze is written as percentages: 0.25 and 0.6 give "X:25% Y:60%".
             line &= "X:" & CInt(game.Gaze.X * 100) & "% Y:" & CInt(game.Gaze.Y * 100) & "%"
         Catch ex As Exception

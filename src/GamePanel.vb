@@ -139,7 +139,7 @@ Public Class GamePanel
 
         ' Example: a setting of 0.5 gives 0.04 + 0.07 = 0.11, which is a 44 px circle on a 400 px
         ' panel.
-        FocusSize = 0.04 + 0.13999999999999999 * setting.FocusSize
+        FocusSize = DesignConst.FocusSizeMin + (DesignConst.FocusSizeMax - DesignConst.FocusSizeMin) * setting.FocusSize
 
         ' Assigning the getter's default creates BrushMain in black, then builds the transparency
         ' key and the character image.
@@ -338,7 +338,7 @@ Public Class GamePanel
     ''' With NoiseEdgeCount 5 both grids are 11 x 11, with indices 0 to 10.
     ''' </summary>
     Private Sub MakeNoise()
-        NoiseEdgeCount = 5
+        NoiseEdgeCount = DesignConst.NoiseEdgeCount
         Dim FrontCandidates As New List(Of Cell)
         Dim BackCandidates As New List(Of Cell)
         Dim RandomIndex As Integer
@@ -444,13 +444,13 @@ Public Class GamePanel
         BitmapWork = New Bitmap(ImageSize.Width, ImageSize.Height)
         gWork = Graphics.FromImage(BitmapWork)
 
-        SetFontSize(gWork, BitmapWork.Size, "ＭＳ Ｐゴシック", CorrectAnswer, FontSize, StringSize)
+        SetFontSize(gWork, BitmapWork.Size, DesignConst.PrimaryFontName, CorrectAnswer, FontSize, StringSize)
         WorkingPoint.X = (ImageSize.Width - StringSize.Width) / 2
         WorkingPoint.Y = (ImageSize.Height - StringSize.Height) / 2
 
         ' The background must be BackColor, because the trimming scans compare against it.
         gWork.Clear(BackColor)
-        Dim FontWork As New Font("ＭＳ Ｐゴシック", FontSize)
+        Dim FontWork As New Font(DesignConst.PrimaryFontName, FontSize)
         gWork.DrawString(CorrectAnswer, FontWork, BrushMain, WorkingPoint)
 
         Disposer(FontWork)
@@ -508,7 +508,7 @@ Public Class GamePanel
         ' The longer ink side sets the square, so the character keeps its proportions when
         ' stretched to a square panel.
         MaxLength = GetMaxValue(BitmapWork.Width - (ActualRegion.Left + ActualRegion.Right), BitmapWork.Height - (ActualRegion.Top + ActualRegion.Bottom))
-        ImageWorkMargin = 35
+        ImageWorkMargin = DesignConst.CharMargin
         ' Example: ink of 600 x 500 gives a 670 x 670 image with the ink placed at 35, 85.
         ImageCharacterBase = New Bitmap(MaxLength + ImageWorkMargin * 2, MaxLength + ImageWorkMargin * 2)
         gBase = Graphics.FromImage(ImageCharacterBase)

@@ -18,8 +18,8 @@ Public Class LevelSetting
 		Set(value As Integer)
 			If value < 1 Then
 				_complexity = 1
-			ElseIf value > 7 Then
-				_complexity = 7
+			ElseIf value > DesignConst.COMPLEXITY_MAX Then
+				_complexity = DesignConst.COMPLEXITY_MAX
 			Else
 				_complexity = value
 			End If
@@ -78,8 +78,8 @@ Public Class LevelSetting
 		Set(value As Integer)
 			If value < 1 Then
 				_chance = 1
-			ElseIf value > 3 Then
-				_chance = 3
+			ElseIf value > DesignConst.CHANCE_MAX Then
+				_chance = DesignConst.CHANCE_MAX
 			Else
 				_chance = value
 			End If
@@ -120,7 +120,7 @@ Public Class LevelSetting
 	''' </summary>
 	Public ReadOnly Property Difficulty As String
 		Get
-			If Me.Complexity = 6 AndAlso Me.FocusSize = 0.5 AndAlso Me.NoiseQuantityFront = 0 AndAlso Me.NoiseQuantityBack = 0.75 AndAlso Me.Chance = 2 Then
+			If Me.Complexity = DesignConst.DEFAULT_COMPLEXITY AndAlso Me.FocusSize = 0.5 AndAlso Me.NoiseQuantityFront = 0 AndAlso Me.NoiseQuantityBack = 0.75 AndAlso Me.Chance = DesignConst.DEFAULT_CHANCE Then
 				Return "Default"
 			End If
 			If Me.Level = 1 Then
@@ -166,11 +166,11 @@ Public Class LevelSetting
 	''' These values must match the "Default" test in Difficulty.
 	''' </summary>
 	Public Sub New()
-		Me.Complexity = 6
+		Me.Complexity = DesignConst.DEFAULT_COMPLEXITY
 		Me.FocusSize = 0.5
 		Me.NoiseQuantityFront = 0.0
 		Me.NoiseQuantityBack = 0.75
-		Me.Chance = 2
+		Me.Chance = DesignConst.DEFAULT_CHANCE
 	End Sub
 
 End Class
