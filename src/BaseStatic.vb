@@ -18,16 +18,13 @@ Public Class BaseStatic
     Public Shared Function GetMiddleColor(ByVal c1 As Color, ByVal c2 As Color, Optional ByVal strength As Double = 0.5) As Color
         Dim cR, cG, cB As Integer
         Dim diff As Integer
-        With c1
-            ' Inside this block a bare dot refers to c2, so c1 is always named explicitly.
-            With c2
-                diff = CInt(.R) - c1.R
-                cR = CByte(c1.R + (diff * strength))
-                diff = CInt(.G) - c1.G
-                cG = CByte(c1.G + (diff * strength))
-                diff = CInt(.B) - c1.B
-                cB = CByte(c1.B + (diff * strength))
-            End With
+        With c2
+            diff = CInt(.R) - c1.R
+            cR = CByte(c1.R + (diff * strength))
+            diff = CInt(.G) - c1.G
+            cG = CByte(c1.G + (diff * strength))
+            diff = CInt(.B) - c1.B
+            cB = CByte(c1.B + (diff * strength))
         End With
         ' Alpha of both inputs is dropped; the result is always opaque.
         Return Color.FromArgb(cR, cG, cB)
@@ -36,8 +33,7 @@ Public Class BaseStatic
     Public Shared Function GetMonoColor(ByVal c As Color, Optional ByVal strength As Double = 1.0) As Color
         ' Grey level is the plain RGB mean, e.g. (30+60+90)/3 = 60.
         Dim avr As Byte = CByte((CInt(c.R) + c.G + c.B) / 3)
-        Dim mColor As Color = GetMiddleColor(c, Color.FromArgb(avr, avr, avr), strength)
-        Return mColor
+        Return GetMiddleColor(c, Color.FromArgb(avr, avr, avr), strength)
     End Function
 
     Public Shared Function GetOtherSideMonoColor(ByVal c As Color, Optional ByVal strength As Double = 1.0) As Color
@@ -50,8 +46,7 @@ Public Class BaseStatic
         Else
             othercol = Color.Black
         End If
-        Dim mColor As Color = GetMiddleColor(c, othercol, strength)
-        Return mColor
+        Return GetMiddleColor(c, othercol, strength)
     End Function
 
     Public Shared Function GetOtherSideColor(ByVal c As Color, Optional ByVal strength As Double = 1.0) As Color
@@ -61,8 +56,7 @@ Public Class BaseStatic
         If c.G < 127.5 Then G = 255 Else G = 0
         If c.B < 127.5 Then B = 255 Else B = 0
 
-        Dim mColor As Color = GetMiddleColor(c, Color.FromArgb(R, G, B), strength)
-        Return mColor
+        Return GetMiddleColor(c, Color.FromArgb(R, G, B), strength)
     End Function
 
     Public Shared Sub Disposer(ByRef obj As IDisposable)

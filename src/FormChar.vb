@@ -275,10 +275,8 @@ Public Class FormChar
 			Return ""
 		End If
 
-		Dim selGrade As Integer = BaseStatic.GetRandom(level, level)
-
-		Dim pos As Integer = BaseStatic.GetRandom(0, Me.CharacterList(selGrade - 1).Count - 1)
-		Return Me.CharacterList(selGrade - 1).Item(pos).Item1
+		Dim pos As Integer = BaseStatic.GetRandom(0, Me.CharacterList(level - 1).Count - 1)
+		Return Me.CharacterList(level - 1).Item(pos).Item1
 
 	End Function
 

@@ -448,7 +448,6 @@ Public Class FormMain
                 Help = Help.Replace("{title}", GetTitle())
                 Help = Help.Replace("{version}", GetVersion())
                 reader.Close()
-                Disposer(reader)
             End Using
         Catch ex As Exception
             ShowError("ヘルプの読み込みに失敗しました。")
@@ -1027,7 +1026,6 @@ Public Class FormMain
                     Tips.Add(line)
                 End While
                 reader.Close()
-                Disposer(reader)
             End Using
 
         Catch ex As Exception
@@ -1065,11 +1063,9 @@ Public Class FormMain
                 End If
                 CharList.Show(Me)
             Case "color"
-                Dim result As DialogResult
                 Dim dialog As New ColorDialog
                 dialog.Color = BackColor
-                result = dialog.ShowDialog(Me)
-                If result = DialogResult.OK Then
+                If dialog.ShowDialog(Me) = DialogResult.OK Then
                     Me.BackColor = dialog.Color
                 End If
                 Disposer(dialog)
@@ -1305,18 +1301,18 @@ Public Class FormMain
         Try
             item.SubItems.Add(line(HistoryList10.Character))
             item.SubItems.Add("Lv." & line(HistoryList10.Level))
-            item.SubItems.Add(CStr(line(HistoryList10.Difficulty)))
+            item.SubItems.Add(line(HistoryList10.Difficulty))
             ' Stored time is in milliseconds. For example, 12345 is shown with one decimal place
             ' as "12.3 秒".
             item.SubItems.Add(ToRoundDown(CLng(line(HistoryList10.Time)) / 1000, 1).ToString("0.0") & " 秒")
             ' Shown as tries used over tries allowed, e.g. "2/3".
-            item.SubItems.Add(CStr(line(HistoryList10.TryCount)) & "/" & CStr(line(HistoryList10.Chance)))
+            item.SubItems.Add(line(HistoryList10.TryCount) & "/" & line(HistoryList10.Chance))
             If line(HistoryList10.Wrong).Length = 0 Then
                 item.SubItems.Add("")
             Else
-                item.SubItems.Add(CStr(line(HistoryList10.Wrong)))
+                item.SubItems.Add(line(HistoryList10.Wrong))
             End If
-            item.SubItems.Add(CStr(line(HistoryList10.Gaze)))
+            item.SubItems.Add(line(HistoryList10.Gaze))
             If CharList.CharacterDictionary.ContainsKey(line(HistoryList10.Character)) Then
                 Dim chardata As FormChar.CharacterData = CharList.CharacterDictionary(line(HistoryList10.Character))
                 If chardata.Grade <= 6 Then
@@ -1329,7 +1325,7 @@ Public Class FormMain
                 item.SubItems.Add("No Data")
                 item.SubItems.Add("0 画")
             End If
-            item.SubItems.Add(CStr(line(HistoryList10.Version)))
+            item.SubItems.Add(line(HistoryList10.Version))
         Catch ex As Exception
             ' A line with a cell that cannot be read gives no row, but its date stays the key of
             ' the next line, as it was when that line was written.
@@ -1377,8 +1373,7 @@ Public Class FormMain
             Using writer As New IO.StreamWriter(SaveFilePath, True, System.Text.Encoding.Default)
                 ' Appending depends on LastLoadHistory matching the last row in the file. That is
                 ' why the answer handler reloads the history after every write.
-                Dim encLine As String = EncryptString(line, LastLoadHistory)
-                writer.WriteLine(encLine)
+                writer.WriteLine(EncryptString(line, LastLoadHistory))
                 writer.Close()
             End Using
         Catch ex As Exception
